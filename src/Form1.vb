@@ -647,6 +647,14 @@ Public Class Form1
     rbLaunchBrowser("http://www.veldeno.com")
   End Sub
 
+  'open the given web address in the user's browser
+  Private Sub rbLaunchBrowser(ByVal sUrl As String)
+    Try
+      Process.Start(sUrl)
+    Catch
+    End Try
+  End Sub
+
   'launch the author web site and check if there is a newer version of this program, checked upon this form loading
   Private Function rbCheckForUpdate() As Boolean
     Dim oWebReq As WebClient
