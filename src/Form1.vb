@@ -60,7 +60,7 @@ Public Class Form1
         iColWidth = 50
       End If
 
-      oTextFile = New FileIO.TextFieldParser(sFileName, System.Text.Encoding.UTF7)
+      oTextFile = New FileIO.TextFieldParser(sFileName, System.Text.Encoding.UTF8)
 
       With oTextFile
         'read from file per line in tabular form with delimiters
@@ -113,10 +113,13 @@ Public Class Form1
               Else
                 'use SCE fields: DateTime is 1/1/2014 00:00:00, Use is in field[1]
                 If sLine(0).Length > 7 Then
-                  ' The SCE date needs '-' at positions 4 and 7 and at least 19 characters. A
+                  ' A date with '-' at positions 4 and 7 needs at least 19 characters. A
                   ' shorter field throws and ends the parse through the outer handler.
                   If sLine(0).Substring(4, 1) = "-" And sLine(0).Substring(7, 1) = "-" Then
                     dTemp = sLine(0).Substring(0, 19)
+                  ElseIf IsDate(Split(sLine(0), " to ")(0)) Then
+                    'slash format: the date and time before " to "
+                    dTemp = Split(sLine(0), " to ")(0)
                   End If
                   If Len(Trim(sLine(1))) >= 5 Then
                     ' Only the first five characters are used. Example: "12.345" becomes 12.34,
@@ -664,7 +667,9 @@ Public Class Form1
 
     Try
       oWebReq = New WebClient
-      sWebVer = oWebReq.DownloadString("http://www.veldeno.com/ver/ver_evcalc.html")
+      Using oWebReq
+        sWebVer = oWebReq.DownloadString("http://www.veldeno.com/ver/ver_evcalc.html")
+      End Using
       sWebVer = sWebVer.Trim()
 
       'compare version from web site against executing assembly, i.e. local program shortcut icon

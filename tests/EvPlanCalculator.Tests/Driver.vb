@@ -18,7 +18,7 @@ Public Module Driver
     Return oForm
   End Function
 
-  'an input file in a folder of its own; each row is "yyyy-MM-dd HH:mm,kWh", written in the SCE or PGE layout
+  'an input file in a folder of its own; each row is "date HH:mm,kWh", written in the SCE or PGE layout
   Public Function UsageFile(ByVal bPGE As Boolean, ByVal ParamArray sRows() As String) As String
     Dim sFile As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "usage.csv")
     Directory.CreateDirectory(Path.GetDirectoryName(sFile))

@@ -27,6 +27,8 @@ Public Class JobTests
       Assert.Equal({1.5, 100.0}, Points(oForm.Chart2.Series(0)))
       Assert.Equal({19.5, 60.0}, Points(oForm.Chart2.Series(1)))
       Assert.True(oForm.btnRefresh.Enabled)
+      RefreshFile(oForm, UsageFile(False, "6/2/2014 14:00,10.000", "7/1/2014 03:00,400.00"))
+      Assert.Equal({"Jun-2014", "Jul-2014", "Total", "Average"}, GridRow(oForm, 0))
     End Using
   End Sub
 
