@@ -37,12 +37,12 @@ Public Class Form1
     Dim sLine() As String
 
     Dim cCostD, cCostTOU, cCumCostD, cCumCostTOU As Decimal
-    Dim dMMM As Double
+    Dim dMonthKwh As Double
 
     Dim iPrevMMM As Integer   'holds last month from previous time interval so that we know when it has changed
     Dim iTierD, iTierTOU As Integer
-    Dim dTemp As Date
-    Dim dTemp2 As Double
+    Dim dDateTime As Date
+    Dim dKwh As Double
     Dim sViewStr As String
     Dim i As Integer
 
@@ -68,15 +68,15 @@ Public Class Form1
         ' Both comma and tab are accepted so either export layout can be read.
         .Delimiters = New String() {",", vbTab}
 
-        dTemp = Now
-        dTemp2 = 0
+        dDateTime = Now
+        dKwh = 0
         sViewStr = ""
         iPrevMMM = 0
         cCostD = 0
         cCostTOU = 0
         iTierD = 0
         iTierTOU = 0
-        dMMM = 0
+        dMonthKwh = 0
         ReDim sData(2, 0)         'dimension a default array of 1 column (index starting at 0) and 3 rows (result sets)
         cCumCostD = 0
         cCumCostTOU = 0
@@ -89,8 +89,8 @@ Public Class Form1
             Cursor = Cursors.WaitCursor
             ' Values are reset on every row so a rejected line cannot reuse the previous row's
             ' date or usage.
-            dTemp = Nothing
-            dTemp2 = 0
+            dDateTime = Nothing
+            dKwh = 0
 
             'pare data from file, make sure line is not empty
             sLine = .ReadFields()
@@ -101,12 +101,12 @@ Public Class Form1
                 ' not a MalformedLineException, so the outer handler ends the whole parse.
                 If sLine(1).Length >= 8 And sLine(2).Length >= 4 Then
                   'use PGE fields: DateTime is 1/1/2014, kWh is 00:00, Use is in field[4]
-                  dTemp = sLine(1) & " " & sLine(2)
+                  dDateTime = sLine(1) & " " & sLine(2)
                   ' The trimmed usage text must be at least 4 characters, so "0.45" is read but
                   ' "0.5" is ignored.
                   If Len(Trim(sLine(4))) >= 4 Then
                     If IsNumeric(sLine(4)) Then
-                      dTemp2 = sLine(4)
+                      dKwh = sLine(4)
                     End If
                   End If
                 End If
@@ -116,34 +116,34 @@ Public Class Form1
                   ' A date with '-' at positions 4 and 7 needs at least 19 characters. A
                   ' shorter field throws and ends the parse through the outer handler.
                   If sLine(0).Substring(4, 1) = "-" And sLine(0).Substring(7, 1) = "-" Then
-                    dTemp = sLine(0).Substring(0, 19)
+                    dDateTime = sLine(0).Substring(0, 19)
                   ElseIf IsDate(Split(sLine(0), " to ")(0)) Then
                     'slash format: the date and time before " to "
-                    dTemp = Split(sLine(0), " to ")(0)
+                    dDateTime = Split(sLine(0), " to ")(0)
                   End If
                   If Len(Trim(sLine(1))) >= 5 Then
                     ' Only the first five characters are used. Example: "12.345" becomes 12.34,
                     ' and a value shorter than five characters is ignored.
                     If IsNumeric(sLine(1).Substring(0, 5)) Then
                       'use only number values up to first 5 digits and truncate any text following
-                      dTemp2 = sLine(1).Substring(0, 5)
+                      dKwh = sLine(1).Substring(0, 5)
                     End If
                   End If
                 End If
               End If
             End If
-            ' Rows with no usable usage leave dTemp2 at 0 and are skipped here, which also drops
+            ' Rows with no usable usage leave dKwh at 0 and are skipped here, which also drops
             ' header lines. Because this gate runs before the EV and solar adjustments, a
             ' zero-usage interval never gets EV kWh added.
-            If dTemp2 > 0 Then
+            If dKwh > 0 Then
               'check if user opted to add EV kWh usage and if such time period is super off-peak
               If chkAddEV.Checked = True Then
                 If Len(Trim(txtEVkwh.Text)) > 0 Then
                   If IsNumeric(Trim(txtEVkwh.Text)) = True Then
                     ' The full EV amount is added to every interval row that falls in the
                     ' carrier's super off-peak hours, not spread across the night.
-                    If GetTimeOfDayUse(dTemp, eCarrier) = TimeOfDayUse.SuperOffPeak Then
-                      dTemp2 = dTemp2 + txtEVkwh.Text
+                    If GetTimeOfDayUse(dDateTime, eCarrier) = TimeOfDayUse.SuperOffPeak Then
+                      dKwh = dKwh + txtEVkwh.Text
                     End If
                   End If
                 End If
@@ -152,17 +152,17 @@ Public Class Form1
               If chkSolar.Checked = True Then
                 If Len(Trim(txtSolarKwh.Text)) > 0 Then
                   If IsNumeric(Trim(txtSolarKwh.Text)) = True Then
-                    ' Solar can push dTemp2 below zero. That gives a negative cost and lowers the
+                    ' Solar can push dKwh below zero. That gives a negative cost and lowers the
                     ' monthly running total, which can move later intervals back into a lower
                     ' tier.
-                    dTemp2 = dTemp2 - GetSolarKwh(Me.txtSolarKwh.Text, dTemp.Hour, GetSeason(dTemp))
+                    dKwh = dKwh - GetSolarKwh(Me.txtSolarKwh.Text, dDateTime.Hour, GetSeason(dDateTime))
                   End If
                 End If
               End If
 
               'check if month has changed, reset cumm cost to zero
-              If dTemp.Month <> iPrevMMM Then
-                dMMM = 0
+              If dDateTime.Month <> iPrevMMM Then
+                dMonthKwh = 0
                 cCumCostD = 0
                 cCumCostTOU = 0
                 iTierD = 1 'initialize first tier indicator
@@ -172,35 +172,35 @@ Public Class Form1
                 ' index 1.
                 ReDim Preserve sData(2, UBound(sData, 2) + 1)         'add a new list column to the existing list (of data records)
                 'start month label here in row 0
-                sData(0, UBound(sData, 2)) = dTemp.ToString("MMM") & "-" & dTemp.Year.ToString
+                sData(0, UBound(sData, 2)) = dDateTime.ToString("MMM") & "-" & dDateTime.Year.ToString
                 'reset details rows for current column
                 sData(1, UBound(sData, 2)) = "0"      'schedule-d cumm cost ($)
                 sData(2, UBound(sData, 2)) = "0"      'schedule-tev cumm cost ($)
               End If
 
-              dMMM = dMMM + dTemp2
+              dMonthKwh = dMonthKwh + dKwh
               'determine which tier is current based on cumm usage within current month
               'for billing purpose, it does not reset until month boundary is crossed
-              If dMMM <= 397 Then
+              If dMonthKwh <= 397 Then
                 iTierTOU = 1
               Else
                 iTierTOU = 2
               End If
               'based on Schedule-D
-              If dMMM <= 305 Then
+              If dMonthKwh <= 305 Then
                 iTierD = 1        'in baseline tier
-              ElseIf dMMM <= 397 Then
+              ElseIf dMonthKwh <= 397 Then
                 iTierD = 2        'over baseline tier, in 101-130% of baseline use
-              ElseIf dMMM <= 611 Then
+              ElseIf dMonthKwh <= 611 Then
                 iTierD = 3        'in 131-200% of baseline use
-              ElseIf dMMM <= 745 Then
+              ElseIf dMonthKwh <= 745 Then
                 iTierD = 4        'over 200% of baseline use
               Else
                 iTierD = 5        'over 200% of baseline use and over 130% of baseline use
               End If
 
               'calculate costs based on Schedule-D
-              cCostD = GetCostAtTier(dTemp2, iTierD, GetTimeOfDayUse(dTemp, eCarrier), GetSeason(dTemp), ScheduleName.ScheduleD, eCarrier)
+              cCostD = GetCostAtTier(dKwh, iTierD, GetTimeOfDayUse(dDateTime, eCarrier), GetSeason(dDateTime), ScheduleName.ScheduleD, eCarrier)
               cCumCostD = cCumCostD + cCostD
               'for chart graph points
               If chkScheduleD.Checked = True Then
@@ -210,7 +210,7 @@ Public Class Form1
               End If
 
               'based on Schedule-TEV
-              cCostTOU = GetCostAtTier(dTemp2, iTierTOU, GetTimeOfDayUse(dTemp, eCarrier), GetSeason(dTemp), ScheduleName.ScheduleTOU, eCarrier)
+              cCostTOU = GetCostAtTier(dKwh, iTierTOU, GetTimeOfDayUse(dDateTime, eCarrier), GetSeason(dDateTime), ScheduleName.ScheduleTOU, eCarrier)
               cCumCostTOU = cCumCostTOU + cCostTOU
               'for chart graph points
               If chkScheduleTEV.Checked = True Then
@@ -218,11 +218,11 @@ Public Class Form1
               End If
 
               'add value to datachart object, value index 0 because only one data series is plotted
-              Me.Chart1.Series(0).Points.AddXY(dTemp.ToString("MM/dd/yyyy"), dTemp2)
+              Me.Chart1.Series(0).Points.AddXY(dDateTime.ToString("MM/dd/yyyy"), dKwh)
 
               'build a display string that includes all details, prepare display string to be exported in a file using tab delimiter
-              sViewStr = sViewStr & dTemp.ToString() & vbTab & dTemp2.ToString & vbTab & cCostD & vbTab & iTierD & vbTab & cCostTOU & vbTab & iTierTOU & vbTab & GetTimeOfDayUse(dTemp, eCarrier).ToString & vbTab & GetSeason(dTemp).ToString & vbTab & vbCrLf
-              iPrevMMM = dTemp.Month            'remember the latest month/year of the last encountered time data read from file
+              sViewStr = sViewStr & dDateTime.ToString() & vbTab & dKwh.ToString & vbTab & cCostD & vbTab & iTierD & vbTab & cCostTOU & vbTab & iTierTOU & vbTab & GetTimeOfDayUse(dDateTime, eCarrier).ToString & vbTab & GetSeason(dDateTime).ToString & vbTab & vbCrLf
+              iPrevMMM = dDateTime.Month            'remember the latest month/year of the last encountered time data read from file
             End If
           Catch ex As FileIO.MalformedLineException
             Cursor = Cursors.Default
@@ -599,9 +599,9 @@ Public Class Form1
 
   'returns a percentage of output given a watts input, time of day (hour), and time of year (season) to account for solar output that may fluctuate
   Private Function GetSolarKwh(ByVal dSolarKwh As Double, ByVal iHourOfDay As Integer, ByVal eTimeOfYear As TimeOfYearRate) As Double
-    Dim dTemp, dRate, dInc As Double
+    Dim dShare, dRate, dInc As Double
 
-    dTemp = 0
+    dShare = 0
     dRate = 0.2
     dInc = 0.125
 
@@ -615,17 +615,17 @@ Public Class Form1
     End If
 
     If iHourOfDay >= 6 And iHourOfDay <= 11 Then
-      dTemp = (iHourOfDay - 5) * dRate
+      dShare = (iHourOfDay - 5) * dRate
     ElseIf iHourOfDay >= 12 And iHourOfDay <= 20 Then
-      dTemp = (20 - iHourOfDay) * dInc
+      dShare = (20 - iHourOfDay) * dInc
     End If
 
-    If dTemp > 1 Then
+    If dShare > 1 Then
       'do not produce more than 100% of max output
-      dTemp = 1
+      dShare = 1
     End If
 
-    GetSolarKwh = dSolarKwh * dTemp
+    GetSolarKwh = dSolarKwh * dShare
   End Function
 
   Private Sub btnRefresh_Click(sender As System.Object, e As System.EventArgs) Handles btnRefresh.Click
@@ -662,8 +662,8 @@ Public Class Form1
   Private Function rbCheckForUpdate() As Boolean
     Dim oWebReq As WebClient
     Dim sWebVer As String
-    Dim sCurVer As System.Version
-    Dim sWebType As System.Version
+    Dim oCurVer As System.Version
+    Dim oWebVer As System.Version
 
     Try
       oWebReq = New WebClient
@@ -673,11 +673,11 @@ Public Class Form1
       sWebVer = sWebVer.Trim()
 
       'compare version from web site against executing assembly, i.e. local program shortcut icon
-      sWebType = New System.Version(sWebVer)
-      sCurVer = System.Reflection.Assembly.GetExecutingAssembly.GetName().Version
+      oWebVer = New System.Version(sWebVer)
+      oCurVer = System.Reflection.Assembly.GetExecutingAssembly.GetName().Version
 
       ' A negative result means the running assembly is older than the published version.
-      If sCurVer.CompareTo(sWebType) < 0 Then
+      If oCurVer.CompareTo(oWebVer) < 0 Then
         Dim sMsg As String = "A new version of the " + Application.ProductName + " is available for download." + ControlChars.CrLf + _
           "Do you wish to close the program and update your software?" + ControlChars.CrLf + _
           "The program will open your browser to the author website."
