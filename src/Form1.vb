@@ -235,7 +235,6 @@ Public Class Form1
         End While
 
         'update grid contents
-        i = 0
         ' This fixed 16 is added only to each month's TOU total, after all intervals are read. It
         ' never affects tiers or the running cost, and it still applies when TOU is unchecked.
         For i = 1 To UBound(sData, 2)
@@ -250,7 +249,6 @@ Public Class Form1
           Dim cTotCost As Double
           Dim cTotCostTOU As Double
 
-          j = 0
           cTotCost = 0
           cTotCostTOU = 0
 
@@ -322,7 +320,6 @@ Public Class Form1
         'export data to file
         If chkExport.Checked = True Then
           Dim answer As String
-          answer = ""
           answer = InputBox("Please specify the file name:", "Export Data")
           If Len(Trim(answer)) > 0 Then
             If Len(Trim(sViewStr)) > 0 Then
@@ -660,14 +657,12 @@ Public Class Form1
 
   'launch the author web site and check if there is a newer version of this program, checked upon this form loading
   Private Function rbCheckForUpdate() As Boolean
-    Dim oWebReq As WebClient
     Dim sWebVer As String
     Dim oCurVer As System.Version
     Dim oWebVer As System.Version
 
     Try
-      oWebReq = New WebClient
-      Using oWebReq
+      Using oWebReq As New WebClient
         sWebVer = oWebReq.DownloadString("http://www.veldeno.com/ver/ver_evcalc.html")
       End Using
       sWebVer = sWebVer.Trim()
