@@ -1,6 +1,6 @@
 Imports System.IO
 
-'the rules, branches and error paths that the jobs rest on
+'the tier, time-of-use and season rules, and the export's and Refresh's error paths
 Public Class RuleTests
 
   'tiers by usage so far in the month (D: 305/397/611/745 kWh, TOU: 397), both reset when the month changes

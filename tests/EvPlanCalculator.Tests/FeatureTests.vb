@@ -1,8 +1,8 @@
 Imports System.IO
 Imports System.Reflection
 
-'one test for each job of shared/JOBS.md, through Form1 as the program joins it
-Public Class JobTests
+'each feature of the program, used through the shown Form1
+Public Class FeatureTests
 
   <Fact>
   Public Sub Start_ShowsTheWindowWithTheResultRows()
